@@ -132,7 +132,7 @@ Public Class frmMain
       Dim diArr1() As FileInfo = DI1.GetFiles                             'Get all files in the exchange directory into file array
 		'look through each file in the exchange directory
 		For intCnt = 0 To diArr1.Length - 1								            'Run through array of fiels with available files
-			strFiles = diArr1(intCnt).ToString							            'get Filename
+			strFiles = diArr1(intCnt).Name							            'get Filename
 			' Option Compare Text makes this search and the name comparisons below
 			' case-insensitive. InStr returns a position, and any nonzero position counts as True.
 			If InStr(strFiles, stBendNo) Then                                   'Determine ifBender number is in the filename
@@ -224,7 +224,7 @@ Public Class frmMain
 				lblPartWaitingName.Visible = True                                'Credentials are made Visible and displayed on screen
 				btnOpenFile.Visible = True  												   'Open File Button is Visible
 
-            lblPartWaitingName.Text = ("Part " + stPartName) + "Has Arrived from TSM"      'Show that the part has arrived via the text
+            lblPartWaitingName.Text = ("Part " + stPartName) + " Has Arrived from TSM"      'Show that the part has arrived via the text
 
             Dim FI1 As New FileInfo(stFileFromSVPath)                        'Create a reference sourcefile for copy  
             ' This fixed copy is overwritten by every arrival and is the file btnOpenFile opens,
