@@ -25,7 +25,6 @@ Public MustInherit Class FormTest
       stPartsDir = Path.Combine(stRoot, "parts")
       Directory.CreateDirectory(Path.Combine(stRoot, "C:"))                  'Stand-in for drive C:
       Environment.CurrentDirectory = stRoot                                  'C:\DeleteMe.txt lands in stRoot/C:
-      File.WriteAllText(Path.Combine(stRoot, "x.$$$"), "outside")            'A part outside the parts directory
    End Sub
 
    ''' <summary>

@@ -34,6 +34,7 @@ Public Class RuleTests
    <Fact>
    Public Sub RecallFromSv_CopiesNothingOutsidePartsOrWhenMissing()
       StartForm()
+      File.WriteAllText(Path.Combine(stRoot, "x.$$$"), "outside")            'A part beside the parts directory
       For Each stName As String In {"..\x", "NOPART"}
          File.WriteAllText(ExFile("RECALL01.S2B"), stName & vbCrLf)        'SV asks for a part
          Assert.True(WaitFor(Function() Not File.Exists(ExFile("RECALL01.S2B"))))
