@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Base of the tests: starts frmMain as the program does, in its own temporary folders, and answers
 ''' the dialogs its handlers open, as a user would.

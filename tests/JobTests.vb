@@ -1,5 +1,3 @@
-Imports System.Xml.Linq
-
 ''' <summary>
 ''' One test for each job of the program, run through frmMain as a user runs it.
 ''' </summary>
