@@ -73,7 +73,7 @@ Public Class frmMain
          MsgBox("The Exchange Directory Cannot be Located" & vbCrLf & _
          "Ensure that it is Accesible and Ready", MsgBoxStyle.Critical, "frmMain_Load")
          ' The label still shows the saved path while the watcher uses C:\, and closing the form
-         ' saves C:\ over the stored setting.
+         ' saves the label's path, so the stored setting is kept.
          stExDirPath = "C:\"
       End If
 
@@ -185,9 +185,9 @@ Public Class frmMain
             ' back and no message is shown.
             If IsInsideFolder(stPartsPath, stFileToCopy) AndAlso File.Exists(stFileToCopy) Then   'If the file exists in the parts directory
                Dim FI1 As New FileInfo(stFileToCopy)                         'Create a reference sourcefile for copy                                  
-               ' CopyTo without overwrite throws an IOException if the outgoing SVFILE .B2S file
-               ' is still in the exchange directory, for example from a send not yet collected.
-               FI1.CopyTo(stNewPath) 												 'Copy file to exchange directory
+               ' Replaces an outgoing SVFILE .B2S file still in the exchange directory, for
+               ' example from a send not yet collected.
+               FI1.CopyTo(stNewPath, True) 												 'Copy file to exchange directory
                FI1 = Nothing                                                 'Release memory from reference variable
             End If
          Case "FileHere"                                                     'SV Sent a new file so file 'here' verified
@@ -209,12 +209,12 @@ Public Class frmMain
 				' and the test below skips extraction. The 6 skips the five tag characters plus
 				' one separator. For "$Pnum PART1" at position 1 followed by CrLf, the start is 7,
 				' the CrLf is found at 12, and Mid takes 12 - 7 = 5 characters, "PART1".
+				stPartName = ""                                                  'No part name until the tag is found
 				intStartLine = InStr(stFileContents, "$Pnum") + 6					   'Start of part number
 				If intStartLine > 6 Then                                         'If there is a starting location for the part name, find end location
-					' With no CrLf after the name, InStr gives 0 and the length passed to Mid goes
-					' negative, which Mid rejects with an error. When the tag is absent,
-					' stPartName keeps the name from the previous part.
-					intTemp = CInt(InStr(intStartLine, stFileContents, (vbCrLf)))  'Use the string we just found to locate the end line of comment data
+					' A CrLf is added to the text searched, so a name with no CrLf after it runs to
+					' the end of the file.
+					intTemp = CInt(InStr(intStartLine, stFileContents & vbCrLf, (vbCrLf)))  'Use the string we just found to locate the end line of comment data
 					stPartName = Mid(stFileContents, intStartLine, intTemp - intStartLine)   'Extract the part name
 				End If
 
@@ -231,7 +231,7 @@ Public Class frmMain
             ' so it always holds the latest part.
             FI1.CopyTo("C:\DeleteMe.txt", True)                              'Copy file so that it can be viewed in Notepad
             Dim stPartFilePath As String = stPartsPath + "\" + stPartName + ".$$$"
-            If IsInsideFolder(stPartsPath, stPartFilePath) Then
+            If stPartName <> "" AndAlso IsInsideFolder(stPartsPath, stPartFilePath) Then   'A part without a name is not stored
                ' Replaces any existing part of the same name.
                FI1.CopyTo(stPartFilePath, True)                              'Copy file to parts directory for the CAD Converter to see
             End If
@@ -283,20 +283,20 @@ Public Class frmMain
       With (OFD1)																					      'Assign browse settings to control properties
          If .ShowDialog = Windows.Forms.DialogResult.OK Then					   	            'Open Browse Window To Choose File To Send.  If User does not hit Cancel, proceed
             stFileToSend = OFD1.FileName                                    'Remember the chosen file path
+         Else
+            Exit Sub
          End If
       End With
 
 #End Region
 
 #Region "Make sure that the chosen file is a file before putting in exchange folder"
-		' On Cancel stFileToSend keeps its last value. Before any pick it is Nothing, and
-		' File.Exists returns False.
+		' Cancel leaves above, so nothing is sent and the timeout does not start.
 		If File.Exists(stFileToSend) Then                                     	'if the picked file does exist then . . .
          stSendPath = stExDirPath + "\" + stSvFileToSV                         '.$$$ file exists.  Create File Path To Hold info IN
          Dim FI1 As New FileInfo(stFileToSend)                                	'Create a reference sourcefile for copy
-         ' CopyTo without overwrite throws an IOException if the file from an earlier send is
-         ' still waiting.
-         FI1.CopyTo(stSendPath)                                                'Copy this to b2s file with path set above in stPath
+         ' Replaces the file from an earlier send that is still waiting.
+         FI1.CopyTo(stSendPath, True)                                                'Copy this to b2s file with path set above in stPath
          FI1 = Nothing                                                         'Release the node from memory
 		End If
 #End Region
@@ -327,9 +327,8 @@ Public Class frmMain
 
 	Private Sub FSW2_Deleted(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles FSW2.Deleted
 
-      ' FSW2 watches every .B2S file, so any deletion stops the timer. That includes the recall
-      ' file and the files Timer1_Tick deletes.
-      Timer1.Stop()                                                            'Stop the timer associated with the timeout event                                            
+      ' FSW2 watches every .B2S file, so only this bender's sent part being taken stops the timer.
+      If e.Name = stSvFileToSV Then Timer1.Stop()                                                            'Stop the timer associated with the timeout event                                            
 		'Verify that the SV Actually received the file and sent that file that the TSM sent, there is no problem
 
 	End Sub
@@ -486,10 +485,10 @@ Public Class frmMain
 
       'Use the folder browser to chose the parts directory
       FBD1.SelectedPath = "C:\Program Files\CIMCORE\SV6\parts\"            'Initial Path to Start With
-      FBD1.ShowDialog()                                                    'Show the dialog
+      If FBD1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub  'Show the dialog, leave if user hits Cancel
 
       'Set the path to the selected path
-      If FBD1.SelectedPath <> "" Then                                      'If user doesn't hit Cancel
+      If FBD1.SelectedPath <> "" Then                                      'If a folder is chosen
          stPartsPath = FBD1.SelectedPath                                   'Set parts directory path module level variable
          lblPartsDirectoryPath.Text = stPartsPath                          'Display the new path
 
@@ -501,10 +500,10 @@ Public Class frmMain
 
       'Use the folder browser to chose the exchange directory
       FBD1.RootFolder = Environment.SpecialFolder.MyComputer               'Limit the directory tree to this machine only
-      FBD1.ShowDialog()                                                    'Show the dialog
+      If FBD1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub  'Show the dialog, leave if user hits Cancel
 
       'Set the path to the selected path
-      If FBD1.SelectedPath <> "" Then                                      'If user doesn't hit Cancel
+      If FBD1.SelectedPath <> "" Then                                      'If a folder is chosen
          stExDirPath = FBD1.SelectedPath                                   'Set exchange directory path module level variable
          lblExDirectoryPath.Text = stExDirPath                             'Display the new path
 
@@ -530,8 +529,8 @@ Public Class frmMain
 
       'save operational data
       SaveSetting(Me.Name, "Settings", "BenderNumber", intBendNo.ToString)
-      SaveSetting(Me.Name, "Settings", "Exchange Directory", stExDirPath)
-      SaveSetting(Me.Name, "Settings", "Parts Directory", stPartsPath)
+      SaveSetting(Me.Name, "Settings", "Exchange Directory", lblExDirectoryPath.Text)   'The label keeps the path set, not the C:\ fallback
+      SaveSetting(Me.Name, "Settings", "Parts Directory", lblPartsDirectoryPath.Text)
       SaveSetting(Me.Name, "Settings", "TimeOutValue", CStr(intTimeOut))
 
       'Release file watchers from memory

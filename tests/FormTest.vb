@@ -56,8 +56,8 @@ Public MustInherit Class FormTest
    ''' <summary>
    ''' Lets the form handle its events until blnDone holds, 15 s at most.
    ''' </summary>
-   Protected Function WaitFor(ByVal blnDone As Func(Of Boolean)) As Boolean
-      Dim dtEnd As Date = Now.AddSeconds(15)                                 'Give up then
+   Protected Function WaitFor(ByVal blnDone As Func(Of Boolean), Optional ByVal intSeconds As Integer = 15) As Boolean
+      Dim dtEnd As Date = Now.AddSeconds(intSeconds)                         'Give up then
       Do Until blnDone() OrElse Now > dtEnd
          Application.DoEvents()                                              'Watcher events, timer ticks
          Threading.Thread.Sleep(20)
@@ -82,7 +82,8 @@ Public MustInherit Class FormTest
 
    ''' <summary>
    ''' Answers whatever dialog is open: a message box is noted and closed, a file dialog gets
-   ''' stAnswer as its file name, a folder browser gets stAnswer as its folder.
+   ''' stAnswer as its file name, a folder browser gets stAnswer as its folder; with no stAnswer
+   ''' either is cancelled.
    ''' </summary>
    Private Sub TMR1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles TMR1.Tick
       For Each F As Form In Application.OpenForms
@@ -92,10 +93,10 @@ Public MustInherit Class FormTest
                For Each C As Control In F.Controls
                   If C.GetType() Is GetType(ComboBox) AndAlso CType(C, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then C.Text = stAnswer
                Next
-               Press(F, "Open")
+               Press(F, If(stAnswer Is Nothing, "Cancel", "Open"))          'No answer: the user cancels
             Case "Browse For Folder"                                         'FolderBrowserDialog
-               CType(Part("FBD1"), FolderBrowserDialog).SelectedPath = stAnswer
-               Press(F, "OK")
+               If stAnswer IsNot Nothing Then CType(Part("FBD1"), FolderBrowserDialog).SelectedPath = stAnswer
+               Press(F, If(stAnswer Is Nothing, "Cancel", "OK"))
             Case Else                                                        'MessageBox
                lstMessages.Add(CStr(F.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(F)))
                F.Close()
