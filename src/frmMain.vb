@@ -124,7 +124,6 @@ Public Class frmMain
 		Dim intEndLine As Integer                                           'End location of Part Name in SV file
 		Dim stFileContents As String                                        'Contents of SV File (temporary variable)
       Dim stRecallFileName As String                                      'Name of Recall File 
-      Dim stFileToDelete As String                                        'file to delete when receiving a recall
 
 		'Start by reading all files in exchange directory and loooking for ones addressed to the appropriate
 		'bender number. buffer a delay to ensure file is complete and available to read
@@ -192,7 +191,6 @@ Public Class frmMain
             End If
          Case "FileHere"                                                     'SV Sent a new file so file 'here' verified
 				Threading.Thread.Sleep(3000)												      'Ensure file has been fully written before attempting to read it	
-            Dim intTemp As Integer                                           'Temporary Variable for Math and Comparing operations
 
             'Create the file path using imbedded path and filename information
             stFileFromSVPath = stExDirPath + "\" + stSvFileFromSV            'Inline the path, file, and extension to the file name
@@ -214,8 +212,8 @@ Public Class frmMain
 				If intStartLine > 6 Then                                         'If there is a starting location for the part name, find end location
 					' A CrLf is added to the text searched, so a name with no CrLf after it runs to
 					' the end of the file.
-					intTemp = CInt(InStr(intStartLine, stFileContents & vbCrLf, (vbCrLf)))  'Use the string we just found to locate the end line of comment data
-					stPartName = Mid(stFileContents, intStartLine, intTemp - intStartLine)   'Extract the part name
+					intEndLine = InStr(intStartLine, stFileContents & vbCrLf, vbCrLf)  'Use the string we just found to locate the end line of comment data
+					stPartName = Mid(stFileContents, intStartLine, intEndLine - intStartLine)   'Extract the part name
 				End If
 
 #End Region
